@@ -31,18 +31,21 @@ Public Class Form1Tests
     Public Sub StartupFileSavesUpiQrAndCloses()
         Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
-        For Each file As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
-            System.IO.File.Copy(file, Path.Combine(folder, Path.GetFileName(file)))
-        Next
-        System.IO.File.WriteAllLines(Path.Combine(folder, "qrfile.nmi"), {"shop@upi", "My Shop", "250.75 INR", "bill"})
-        Dim program As Process = Process.Start(New ProcessStartInfo("mono", "QR.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
-        Dim closed As Boolean = program.WaitForExit(60000)
-        If Not closed Then program.Kill()
-        Assert.True(closed)
-        Using saved As New Bitmap(Path.Combine(folder, "qrfile", "bill.jpg"))
-            Assert.Equal("upi://pay?pa=shop@upi&pn=My Shop&am=250.75&cu=INR", Decode(saved))
-        End Using
-        Directory.Delete(folder, True)
+        Try
+            For Each file As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
+                System.IO.File.Copy(file, Path.Combine(folder, Path.GetFileName(file)))
+            Next
+            System.IO.File.WriteAllLines(Path.Combine(folder, "qrfile.nmi"), {"shop@upi", "My Shop", "250.75 INR", "bill"})
+            Dim program As Process = Process.Start(New ProcessStartInfo("mono", "QR.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
+            Dim closed As Boolean = program.WaitForExit(60000)
+            If Not closed Then program.Kill()
+            Assert.True(closed)
+            Using saved As New Bitmap(Path.Combine(folder, "qrfile", "bill.jpg"))
+                Assert.Equal("upi://pay?pa=shop@upi&pn=My Shop&am=250.75&cu=INR", Decode(saved))
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
     End Sub
 
     <Fact>
