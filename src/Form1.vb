@@ -19,6 +19,7 @@ Public Class Form1
             Dim qrData As QRCodeData = qrGen.CreateQrCode(validq, QRCodeGenerator.ECCLevel.L)
             Dim qrCodeObject As New QRCode(qrData)
             Dim qrCodeImage As Bitmap = qrCodeObject.GetGraphic(10)
+            If picqrcode.Image IsNot Nothing Then picqrcode.Image.Dispose()
             picqrcode.Image = qrCodeImage
 
             Dim rs As String = System.Windows.Forms.Application.StartupPath()
@@ -63,7 +64,7 @@ Public Class Form1
 
             ' Val reads only the leading number and ignores the rest, so "250.75 INR" gives 250.75
             ' and a blank or non-numeric amount gives 0.
-            Dim paystring As String = "upi://pay?pa=" & upaddress & "&pn=" & Namess & "&am=" & Val(qramount) & "&cu=INR"
+            Dim paystring As String = "upi://pay?pa=" & upaddress & "&pn=" & Uri.EscapeDataString(If(Namess, "")) & "&am=" & Val(qramount).ToString(Globalization.CultureInfo.InvariantCulture) & "&cu=INR"
 
             Dim qrGen As New QRCodeGenerator()
             Dim qrData As QRCodeData = qrGen.CreateQrCode(paystring, QRCodeGenerator.ECCLevel.L)
@@ -79,7 +80,7 @@ Public Class Form1
             End If
 
             Dim qrframePath As String = System.IO.Path.Combine(folderPath, filename & ".jpg")
-            qrCodeImage.Save(qrframePath, Imaging.ImageFormat.Png)
+            qrCodeImage.Save(qrframePath, Imaging.ImageFormat.Jpeg)
 
             ' Closing inside Load means a successful run never shows the form. Any failure goes to
             ' the catch and leaves the form open.

@@ -41,7 +41,7 @@ Public Class Form1Tests
             If Not closed Then program.Kill()
             Assert.True(closed)
             Using saved As New Bitmap(Path.Combine(folder, "qrfile", "bill.jpg"))
-                Assert.Equal("upi://pay?pa=shop@upi&pn=My Shop&am=250.75&cu=INR", Decode(saved))
+                Assert.Equal("upi://pay?pa=shop@upi&pn=My%20Shop&am=250.75&cu=INR", Decode(saved))
             End Using
         Finally
             Directory.Delete(folder, True)
