@@ -41,6 +41,7 @@ Public Class Form1
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         txtqrname.Clear()
+        If picqrcode.Image IsNot Nothing Then picqrcode.Image.Dispose()
         picqrcode.Image = Nothing
     End Sub
 
