@@ -7,16 +7,16 @@ Public Class Form1
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Try
             ' Trimming makes input of only spaces count as empty.
-            Dim validq As String = txtqrname.Text.Trim()
+            Dim qrText As String = txtqrname.Text.Trim()
 
 
-            If String.IsNullOrEmpty(validq) Then
+            If String.IsNullOrEmpty(qrText) Then
                 MessageBox.Show("Please enter text to generate QR Code", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return
             End If
 
             Dim qrGen As New QRCodeGenerator()
-            Dim qrData As QRCodeData = qrGen.CreateQrCode(validq, QRCodeGenerator.ECCLevel.L)
+            Dim qrData As QRCodeData = qrGen.CreateQrCode(qrText, QRCodeGenerator.ECCLevel.L)
             Dim qrCodeObject As New QRCode(qrData)
             Dim qrCodeImage As Bitmap = qrCodeObject.GetGraphic(10)
             If picqrcode.Image IsNot Nothing Then picqrcode.Image.Dispose()
@@ -28,11 +28,11 @@ Public Class Form1
                 System.IO.Directory.CreateDirectory(folderPath)
             End If
 
-            Dim qrframePath As String = System.IO.Path.Combine(folderPath, "QRCode.png")
+            Dim qrImagePath As String = System.IO.Path.Combine(folderPath, "QRCode.png")
             ' Every click overwrites the same QRCode.png.
-            qrCodeImage.Save(qrframePath, Imaging.ImageFormat.Png)
+            qrCodeImage.Save(qrImagePath, Imaging.ImageFormat.Png)
 
-            MessageBox.Show($"QR Code saved successfully to: {qrframePath}", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show($"QR Code saved successfully to: {qrImagePath}", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
             MessageBox.Show($"Error generating QR Code: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -55,7 +55,7 @@ Public Class Form1
             ' The file must hold four lines in this order: payee address, payee name, amount, file
             ' name. A missing line reads as Nothing and becomes empty in the strings below.
             Dim upaddress As String = reader.ReadLine()
-            Dim Namess As String = reader.ReadLine()
+            Dim payeename As String = reader.ReadLine()
             Dim qramount As String = reader.ReadLine()
             Dim filename As String = reader.ReadLine()
 
@@ -65,7 +65,7 @@ Public Class Form1
 
             ' Val reads only the leading number and ignores the rest, so "250.75 INR" gives 250.75
             ' and a blank or non-numeric amount gives 0.
-            Dim paystring As String = "upi://pay?pa=" & upaddress & "&pn=" & Uri.EscapeDataString(If(Namess, "")) & "&am=" & Val(qramount).ToString(Globalization.CultureInfo.InvariantCulture) & "&cu=INR"
+            Dim paystring As String = "upi://pay?pa=" & upaddress & "&pn=" & Uri.EscapeDataString(If(payeename, "")) & "&am=" & Val(qramount).ToString(Globalization.CultureInfo.InvariantCulture) & "&cu=INR"
 
             Dim qrGen As New QRCodeGenerator()
             Dim qrData As QRCodeData = qrGen.CreateQrCode(paystring, QRCodeGenerator.ECCLevel.L)
@@ -80,8 +80,8 @@ Public Class Form1
                 System.IO.Directory.CreateDirectory(folderPath)
             End If
 
-            Dim qrframePath As String = System.IO.Path.Combine(folderPath, filename & ".jpg")
-            qrCodeImage.Save(qrframePath, Imaging.ImageFormat.Jpeg)
+            Dim qrImagePath As String = System.IO.Path.Combine(folderPath, filename & ".jpg")
+            qrCodeImage.Save(qrImagePath, Imaging.ImageFormat.Jpeg)
 
             ' Closing inside Load means a successful run never shows the form. Any failure goes to
             ' the catch and leaves the form open.
