@@ -22,8 +22,7 @@ Public Class Form1
             If picqrcode.Image IsNot Nothing Then picqrcode.Image.Dispose()
             picqrcode.Image = qrCodeImage
 
-            Dim rs As String = System.Windows.Forms.Application.StartupPath()
-            Dim folderPath As String = System.IO.Path.Combine(rs, "QRCODEIMAGE")
+            Dim folderPath As String = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath(), "QRCODEIMAGE")
             If Not System.IO.Directory.Exists(folderPath) Then
                 System.IO.Directory.CreateDirectory(folderPath)
             End If
@@ -47,8 +46,7 @@ Public Class Form1
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            Dim vv As New System.IO.FileStream((Application.StartupPath & "\qrfile.nmi"), IO.FileMode.Open)
-            Dim reader As New IO.StreamReader(vv)
+            Dim reader As New IO.StreamReader(New System.IO.FileStream((Application.StartupPath & "\qrfile.nmi"), IO.FileMode.Open))
             reader.BaseStream.Seek(0, SeekOrigin.Begin)
 
 
@@ -74,8 +72,7 @@ Public Class Form1
             Dim qrCodeImage As Bitmap = qrCodeObject.GetGraphic(2)
             picqrcode.Image = qrCodeImage
 
-            Dim rs As String = System.Windows.Forms.Application.StartupPath()
-            Dim folderPath As String = System.IO.Path.Combine(rs, "qrfile")
+            Dim folderPath As String = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath(), "qrfile")
             If Not System.IO.Directory.Exists(folderPath) Then
                 System.IO.Directory.CreateDirectory(folderPath)
             End If
